@@ -98,6 +98,14 @@ Partial Public Class Form1
 
     End Sub
 
+    Private Sub ComboBox4_SelectedIndexChanged(sender As System.Object, e As System.EventArgs) Handles ComboBox4.SelectedIndexChanged
+
+        If SerialPort1.IsOpen = True Then
+            SerialPort1.Close()
+        End If
+        SerialPort1.DataBits = ComboBox4.Text
+    End Sub
+
     Private Sub ComboBox5_SelectedIndexChanged(sender As System.Object, e As System.EventArgs) Handles ComboBox5.SelectedIndexChanged
 
         If SerialPort1.IsOpen = True Then
