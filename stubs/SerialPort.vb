@@ -58,84 +58,18 @@ Namespace Global.System.IO.Ports
         Private ReadOnly _buffer As New Global.System.Collections.Generic.List(Of Byte)
         Private _session As Session
 
-        Private _portName As String = "COM1"
-        Private _baudRate As Integer = 9600
-        Private _parity As Parity = Parity.None
-        Private _dataBits As Integer = 8
-        Private _stopBits As StopBits = StopBits.One
-        Private _encoding As Global.System.Text.Encoding = Global.System.Text.Encoding.ASCII
-
         Public Event DataReceived As SerialDataReceivedEventHandler
 
-        Public Sub New()
-        End Sub
-
         Public Sub New(ByVal container As Global.System.ComponentModel.IContainer)
-            If container Is Nothing Then Throw New Global.System.ArgumentNullException("container")
             container.Add(Me)
         End Sub
 
-        Public Property PortName As String
-            Get
-                Return _portName
-            End Get
-            Set(ByVal value As String)
-                If value Is Nothing Then Throw New Global.System.ArgumentNullException("PortName")
-                If value.Length = 0 Then Throw New Global.System.ArgumentException("The PortName cannot be empty.", "PortName")
-                If IsOpen Then Throw New Global.System.InvalidOperationException("The PortName cannot be set while the port is open.")
-                _portName = value
-            End Set
-        End Property
-
-        Public Property BaudRate As Integer
-            Get
-                Return _baudRate
-            End Get
-            Set(ByVal value As Integer)
-                If value <= 0 Then Throw New Global.System.ArgumentOutOfRangeException("BaudRate", "Positive number required.")
-                _baudRate = value
-            End Set
-        End Property
-
-        Public Property Parity As Parity
-            Get
-                Return _parity
-            End Get
-            Set(ByVal value As Parity)
-                If value < Parity.None OrElse value > Parity.Space Then Throw New Global.System.ArgumentOutOfRangeException("Parity")
-                _parity = value
-            End Set
-        End Property
-
-        Public Property DataBits As Integer
-            Get
-                Return _dataBits
-            End Get
-            Set(ByVal value As Integer)
-                If value < 5 OrElse value > 8 Then Throw New Global.System.ArgumentOutOfRangeException("DataBits", "Argument must be between 5 and 8.")
-                _dataBits = value
-            End Set
-        End Property
-
-        Public Property StopBits As StopBits
-            Get
-                Return _stopBits
-            End Get
-            Set(ByVal value As StopBits)
-                If value < StopBits.One OrElse value > StopBits.OnePointFive Then Throw New Global.System.ArgumentOutOfRangeException("StopBits")
-                _stopBits = value
-            End Set
-        End Property
-
-        Public Property Encoding As Global.System.Text.Encoding
-            Get
-                Return _encoding
-            End Get
-            Set(ByVal value As Global.System.Text.Encoding)
-                If value Is Nothing Then Throw New Global.System.ArgumentNullException("Encoding")
-                _encoding = value
-            End Set
-        End Property
+        Public Property PortName As String = "COM1"
+        Public Property BaudRate As Integer = 9600
+        Public Property Parity As Parity = Parity.None
+        Public Property DataBits As Integer = 8
+        Public Property StopBits As StopBits = StopBits.One
+        Public Property Encoding As Global.System.Text.Encoding = Global.System.Text.Encoding.ASCII
 
         Public ReadOnly Property IsOpen As Boolean
             Get
@@ -148,7 +82,7 @@ Namespace Global.System.IO.Ports
 
             ' Throws (FileNotFoundException, UnauthorizedAccessException, ...) when the name leads
             ' nowhere, so the caller's error handling sees a port that did not open.
-            Dim stream As New Global.System.IO.FileStream(_portName, Global.System.IO.FileMode.Open,
+            Dim stream As New Global.System.IO.FileStream(PortName, Global.System.IO.FileMode.Open,
                 Global.System.IO.FileAccess.ReadWrite, Global.System.IO.FileShare.ReadWrite, 1)
 
             Dim s As New Session()
@@ -159,7 +93,6 @@ Namespace Global.System.IO.Ports
             End SyncLock
             s.Reader = New Global.System.Threading.Thread(Sub() ReadLoop(s))
             s.Reader.IsBackground = True
-            s.Reader.Name = "SerialPort reader " & _portName
             _session = s
             s.Reader.Start()
         End Sub
@@ -184,23 +117,18 @@ Namespace Global.System.IO.Ports
         Public Sub Write(ByVal text As String, ByVal offset As Integer, ByVal count As Integer)
             Dim s As Session = _session
             If s Is Nothing Then Throw New Global.System.InvalidOperationException("The port is closed.")
-            If text Is Nothing Then Throw New Global.System.ArgumentNullException("text")
-            If offset < 0 Then Throw New Global.System.ArgumentOutOfRangeException("offset")
-            If count < 0 Then Throw New Global.System.ArgumentOutOfRangeException("count")
-            If text.Length - offset < count Then Throw New Global.System.ArgumentException("Offset and length were out of bounds.")
-            Dim bytes As Byte() = _encoding.GetBytes(text.ToCharArray(), offset, count)
+            Dim bytes As Byte() = Encoding.GetBytes(text.ToCharArray(), offset, count)
             s.Stream.Write(bytes, 0, bytes.Length)
             s.Stream.Flush()
         End Sub
 
         Public Function ReadExisting() As String
-            If Not IsOpen Then Throw New Global.System.InvalidOperationException("The port is closed.")
             Dim bytes As Byte()
             SyncLock _bufferLock
                 bytes = _buffer.ToArray()
                 _buffer.Clear()
             End SyncLock
-            Return _encoding.GetString(bytes)
+            Return Encoding.GetString(bytes)
         End Function
 
         Private Sub ReadLoop(ByVal s As Session)
@@ -226,15 +154,11 @@ Namespace Global.System.IO.Ports
                     Continue Do
                 End If
 
-                Dim eventType As SerialData = SerialData.Chars
                 SyncLock _bufferLock
-                    For i As Integer = 0 To n - 1
-                        _buffer.Add(chunk(i))
-                        If chunk(i) = 26 Then eventType = SerialData.Eof
-                    Next
+                    _buffer.AddRange(chunk.Take(n))
                 End SyncLock
                 If s.Stopping Then Exit Do
-                RaiseEvent DataReceived(Me, New SerialDataReceivedEventArgs(eventType))
+                RaiseEvent DataReceived(Me, New SerialDataReceivedEventArgs(SerialData.Chars))
             Loop
         End Sub
 
