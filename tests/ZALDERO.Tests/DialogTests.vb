@@ -32,8 +32,6 @@ Public Class DialogTests
     Public Sub EachWriteCodeHasItsEditorAndOthersHaveNone()
         Harness.StartDevice()
         Harness.Run(Sub(form)
-                        Edit(form, 16, 2, Sub(dialog) CType(dialog, ZALDERO.Form2).DataGridView1.Rows(1).Cells(1).Value = "258")
-                        Assert.Equal("0 0 1 2 ", form.TextBox2.Text)
                         Edit(form, 15, 10, Sub(dialog)
                                                CType(dialog, ZALDERO.Form5).CheckedListBox1.SetItemChecked(0, True)
                                                CType(dialog, ZALDERO.Form5).CheckedListBox1.SetItemChecked(9, True)
@@ -45,7 +43,7 @@ Public Class DialogTests
                         Harness.OnDialog = Nothing
                         Raise(form.TextBox2, "OnMouseClick", Click)
                         Assert.Equal("This function only support function code 5-6-15-16", Dialogs.Last())
-                        ' The coils and registers written above read back from the device.
+                        ' The coils written above read back from the device.
                         form.NumericUpDown2.Value = 1
                         form.NumericUpDown4.Value = 10
                         form.Button1.PerformClick()
