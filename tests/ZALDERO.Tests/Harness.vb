@@ -122,8 +122,9 @@ Friend Module Harness
         device.StandardOutput.ReadLine()
     End Sub
 
-    ''' <summary>Starts the scripted device behind COM2 once, and clears its request list.</summary>
+    ''' <summary>Starts the scripted device behind COM2 once; it starts silent, with no requests.</summary>
     Friend Sub StartPeer()
+        Reply = Nothing
         SyncLock Requests
             Requests.Clear()
         End SyncLock

@@ -103,7 +103,6 @@ Public Class SerialTests
                         Assert.Equal("", form.TextBox6.Text)
                         Assert.Equal("", form.TextBox10.Text)
                     End Sub)
-        Harness.Reply = Nothing
     End Sub
 
     <Fact>

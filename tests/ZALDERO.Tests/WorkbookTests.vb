@@ -12,6 +12,7 @@ Public Class WorkbookTests
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
+        Microsoft.Office.Interop.Excel.Application.RefuseCalls = False
         File.Delete(Home & "Original.xls")
         File.Delete(Home & "Original_run.xls")
         If Directory.Exists(Home & "Data") Then Directory.Delete(Home & "Data", True)
@@ -135,7 +136,6 @@ Public Class WorkbookTests
                         Dim last As Integer = form.NumericUpDown8.Value + 1
                         Assert.All(Enumerable.Range(3, last - 3), Sub(row) Assert.Equal("400", Cell(form, row, 2)))
                     End Sub)
-        Microsoft.Office.Interop.Excel.Application.RefuseCalls = False
     End Sub
 
     <Fact>
