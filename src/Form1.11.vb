@@ -9,11 +9,12 @@ Partial Public Class Form1
         Dim queue As Object(,) = row_field("ErrorArray_")?.GetValue(Me)
         ' There is no ErrorArray_0, so grid row 0 has nothing to queue into.
         If queue Is Nothing Then Exit Sub
-        Dim queued As Integer = row_field("error_r").GetValue(Me)
+        Dim counter As System.Reflection.FieldInfo = row_field("error_r")
+        Dim queued As Integer = counter.GetValue(Me)
         For i As Integer = 0 To count - 1
             queue(queued, i) = DataArray(0, i)
         Next
-        row_field("error_r").SetValue(Me, queued + 1)
+        counter.SetValue(Me, queued + 1)
     End Sub
 
     ''' <summary>
@@ -21,9 +22,10 @@ Partial Public Class Form1
     ''' written, from column offset + 2, then empties the queue.
     ''' </summary>
     Private Sub buffer_excel(ByVal offset As Integer, ByVal count As Integer)
-        Dim queued As Integer = row_field("error_r").GetValue(Me)
+        Dim counter As System.Reflection.FieldInfo = row_field("error_r")
+        Dim queued As Integer = counter.GetValue(Me)
         Ex.Worksheets(1).cells(NumericUpDown8.Value + 1 - queued, offset + 2).Resize(queued, count).Value = row_field("ErrorArray_").GetValue(Me)
-        row_field("error_r").SetValue(Me, 0)
+        counter.SetValue(Me, 0)
     End Sub
 
     ''' <summary>The field of the current grid row, by its number: error_r5 or ErrorArray_5 for row 5.</summary>

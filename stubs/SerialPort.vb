@@ -88,9 +88,6 @@ Namespace Global.System.IO.Ports
             Dim s As New Session()
             s.Stream = stream
             s.Fd = stream.SafeFileHandle.DangerousGetHandle().ToInt32()
-            SyncLock _bufferLock
-                _buffer.Clear()
-            End SyncLock
             s.Reader = New Global.System.Threading.Thread(Sub() ReadLoop(s))
             s.Reader.IsBackground = True
             _session = s
