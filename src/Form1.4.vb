@@ -314,7 +314,7 @@ L1:
 
         ' A bad field jumps to L1: text that is not a number, an index outside a combo's items, or
         ' a value outside a NumericUpDown's range. Fields already read keep their values, and
-        ' flex_cell_adres and the port encoding at atla are skipped.
+        ' flex_cell_adres at atla is skipped.
         On Error GoTo L1
 
         DataGridView1.Width = 316
@@ -335,6 +335,11 @@ L1:
 
         ' Set before the grid fields are read, since that loop reads RowCount rows.
         DataGridView1.RowCount = 16
+
+        ' SerialPort defaults to ASCII encoding, which turns every received byte above 127 into
+        ' "?". With the ANSI code page, each byte becomes one char that Asc turns back into the
+        ' same number, so data and CRC bytes keep their values.
+        SerialPort1.Encoding = System.Text.Encoding.Default
 
         If My.Computer.FileSystem.FileExists("configure.flt") Then
             Data_Cell = My.Computer.FileSystem.ReadAllText("configure.flt", System.Text.Encoding.Default)
@@ -567,11 +572,6 @@ L1:
 
 atla:
         Call flex_cell_adres()
-
-        ' SerialPort defaults to ASCII encoding, which turns every received byte above 127 into
-        ' "?". With the ANSI code page, each byte becomes one char that Asc turns back into the
-        ' same number, so data and CRC bytes keep their values.
-        SerialPort1.Encoding = System.Text.Encoding.Default
 
         Exit Sub
 L1:

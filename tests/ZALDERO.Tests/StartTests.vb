@@ -47,12 +47,18 @@ Public Class StartTests
 
     <Fact>
     Public Sub ABadSettingsFieldKeepsTheFieldsBeforeItAndSaysSo()
-        File.WriteAllText("configure.flt", "1%3%x%0%0%")
+        File.WriteAllText("configure.flt", "0%3%x%0%0%")
+        Harness.StartDevice()
         Harness.Run(Sub(form)
                         Assert.Contains("Configure.flt file is wrong! Please check your set value", Dialogs)
-                        Assert.Equal("COM2", form.ComboBox1.Text)
+                        Assert.Equal("COM1", form.ComboBox1.Text)
                         Assert.Equal("2400", form.ComboBox2.Text)
-                        Assert.Same(Text.Encoding.ASCII, form.SerialPort1.Encoding)
+                        ' Code 3 at 0 is framed 01 03 00 00 00 01 84 0A: a byte above 127 crosses the link.
+                        form.NumericUpDown2.Value = 3
+                        form.NumericUpDown3.Value = 0
+                        form.Button1.PerformClick()
+                        Until(Function() form.TextBox10.Text = "1")
+                        Assert.Equal(form.TextBox7.Text, form.TextBox8.Text)
                     End Sub, keepSettings:=True)
     End Sub
 
