@@ -88,6 +88,15 @@ Namespace Global.System.IO.Ports
             Dim s As New Session()
             s.Stream = stream
             s.Fd = stream.SafeFileHandle.DangerousGetHandle().ToInt32()
+
+            ' A pseudo-terminal keeps what came while it was closed, such as the late reply to a
+            ' request sent just before Close; a real line would have lost it, so it is dropped.
+            Dim pending As PollFd
+            pending.Fd = s.Fd
+            pending.Events = POLLIN
+            Dim chunk(4095) As Byte
+            Do While poll(pending, New Global.System.UIntPtr(1UI), 0) > 0 AndAlso stream.Read(chunk, 0, chunk.Length) > 0
+            Loop
             s.Reader = New Global.System.Threading.Thread(Sub() ReadLoop(s))
             s.Reader.IsBackground = True
             _session = s

@@ -3,7 +3,9 @@
 ' Debian's libmodbus5: every request for its slave address is answered from its own coils,
 ' discrete inputs, holding registers and input registers (100 of each, all starting at 0,
 ' keeping what is written; a request past them gets exception 2). Requests for another
-' address are ignored by libmodbus (no reply).
+' address are ignored by libmodbus (no reply). Each reply waits as long as it would take on a
+' 9600 baud line for the request to go out and the 3.5-character RTU silence to pass (11 bits,
+' about 1.15 ms, a character), since a pseudo-terminal would otherwise answer at once.
 '
 ' Usage: mono Device.exe <pseudo-terminal> [slave address, default 1]
 '   e.g. socat pty,raw,echo=0,link=COM1 pty,raw,echo=0,link=device.tty &
@@ -65,6 +67,7 @@ Module Device
         Do
             Dim n As Integer = modbus_receive(ctx, req)
             If n > 0 Then
+                Threading.Thread.Sleep(CInt(Math.Ceiling((n + 3.5) * 11 * 1000 / 9600)))
                 modbus_reply(ctx, req, n, mapping)
             ElseIf n < 0 Then
                 ' Nothing came (a pseudo-terminal may read 0 bytes) or a bad frame (wrong CRC,

@@ -141,7 +141,11 @@ Friend Module Harness
                                              Requests.Add(request)
                                          End SyncLock
                                          Dim answer As Byte() = Reply?.Invoke(request)
-                                         If answer IsNot Nothing Then line.Write(answer, 0, answer.Length) : line.Flush()
+                                         If answer Is Nothing Then Continue Do
+                                         ' As long as the device stand-in waits: request and RTU silence at 9600 baud.
+                                         Thread.Sleep(CInt(Math.Ceiling((count + 3.5) * 11 * 1000 / 9600)))
+                                         line.Write(answer, 0, answer.Length)
+                                         line.Flush()
                                      Loop
                                  End Sub)
         reader.IsBackground = True
