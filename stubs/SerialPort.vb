@@ -54,6 +54,14 @@ Namespace Global.System.IO.Ports
         ' thread does not wake it, so the reader reads only after poll says there is something.
         Private Declare Function poll Lib "libc" (ByRef fds As PollFd, ByVal nfds As Global.System.UIntPtr, ByVal timeout As Integer) As Integer
 
+        ' Whether a read of fd would find something, waiting up to timeout milliseconds.
+        Private Shared Function Readable(ByVal fd As Integer, ByVal timeout As Integer) As Boolean
+            Dim p As PollFd
+            p.Fd = fd
+            p.Events = POLLIN
+            Return poll(p, New Global.System.UIntPtr(1UI), timeout) > 0
+        End Function
+
         Private ReadOnly _bufferLock As New Object()
         Private ReadOnly _buffer As New Global.System.Collections.Generic.List(Of Byte)
         Private _session As Session
@@ -91,11 +99,8 @@ Namespace Global.System.IO.Ports
 
             ' A pseudo-terminal keeps what came while it was closed, such as the late reply to a
             ' request sent just before Close; a real line would have lost it, so it is dropped.
-            Dim pending As PollFd
-            pending.Fd = s.Fd
-            pending.Events = POLLIN
             Dim chunk(4095) As Byte
-            Do While poll(pending, New Global.System.UIntPtr(1UI), 0) > 0 AndAlso stream.Read(chunk, 0, chunk.Length) > 0
+            Do While Readable(s.Fd, 0) AndAlso stream.Read(chunk, 0, chunk.Length) > 0
             Loop
             s.Reader = New Global.System.Threading.Thread(Sub() ReadLoop(s))
             s.Reader.IsBackground = True
@@ -142,10 +147,7 @@ Namespace Global.System.IO.Ports
             Do Until s.Stopping
                 Dim n As Integer
                 Try
-                    Dim p As PollFd
-                    p.Fd = s.Fd
-                    p.Events = POLLIN
-                    If poll(p, New Global.System.UIntPtr(1UI), 20) <= 0 Then Continue Do
+                    If Not Readable(s.Fd, 20) Then Continue Do
                     If s.Stopping Then Exit Do
                     n = s.Stream.Read(chunk, 0, chunk.Length)
                 Catch ex As Global.System.Exception
