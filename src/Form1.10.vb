@@ -525,9 +525,9 @@ hata:
                                 If Mid(veri, konum, 1) = " " Then
                                     bayt_text = Mid(veri, bas, konum - bas)
                                     For bit = 1 To bayt_text.Length
-                                        ' Byte 0, bit 1 lands in column 2, so column 1 is never
-                                        ' written by this branch.
-                                        hucre = bayt * 8 + bit + 1
+                                        ' Byte 0, bit 1 lands in the column held in grid column 4,
+                                        ' where excel_yaz_code_15 reads it back.
+                                        hucre = bayt * 8 + bit - 1 + DataGridView1.Rows(satir).Cells(4).Value
                                         Ex.Worksheets(1).Cells(1, hucre).value = Mid(bayt_text, bit, 1)
                                     Next
                                     bayt = bayt + 1

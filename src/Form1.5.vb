@@ -453,8 +453,8 @@ Partial Public Class Form1
         End If
 
         ' If touching Ex fails because Excel is not open, execution jumps to selam and opens it
-        ' even when excel_drm is True. The handler stays active for the rest of this method, so a
-        ' later error here also lands in excel_ac.
+        ' even when excel_drm is True. The handler ends there, so a later error here is not taken
+        ' for a closed workbook.
         On Error GoTo selam
         Ex.ActiveWorkbook.Application.ScreenUpdating = True
 
@@ -462,6 +462,8 @@ Partial Public Class Form1
 selam:
             excel_ac()
         End If
+        On Error GoTo 0
+        If excel_drm = False Then Exit Sub
 
 
 

@@ -128,7 +128,8 @@ a01:
                     ' Flushes the queued pass numbers together with the current one in a single
                     ' block that ends at the current row. Example: error_cnt = 2 and pass 10
                     ' writes entries 0..2 to rows 8..10. The start row is held at 1 after a
-                    ' counter reset.
+                    ' counter reset. A pass queued earlier in this same pass is the current one.
+                    If ErrorArray_cnt(error_cnt - 1, 0) = NumericUpDown8.Value Then error_cnt = error_cnt - 1
                     ErrorArray_cnt(error_cnt, 0) = NumericUpDown8.Value
                     i = NumericUpDown8.Value - error_cnt
                     If i < 1 Then i = 1
@@ -153,6 +154,8 @@ a00:
                     ' Any other workbook error stops sending through a04.
                     GoTo a04
                 End If
+                ' Later errors are not taken for a missing workbook.
+                On Error GoTo 0
             Else
                 ' With logging off, nothing stays queued.
                 error_cnt = 0

@@ -15,14 +15,18 @@ Partial Public Class Form1
 hata_excel_ac:
             excel_ac()
         End If
+        ' Later errors, such as in send_excelli, are not taken for a missing workbook.
+        On Error GoTo 0
+        If excel_drm = False Then Exit Sub
         send_mode = 3
         PictureBox1.Visible = False
         PictureBox2.Visible = False
         If Timer1.Enabled = False Then send_excelli()
     End Sub
     Private Sub excel_ac()
-        ' Any failing step is skipped and the rest still runs, so excel_drm ends True either way.
-        On Error Resume Next
+        ' A failing step ends the setup at hata, so excel_drm stays False and the next start tries
+        ' again.
+        On Error GoTo hata
         Ex = New Microsoft.Office.Interop.Excel.ApplicationClass
 
         Dim path, path2 As String
@@ -34,8 +38,8 @@ hata_excel_ac:
         path = Mid(path, 1, path.Length - 28) & "Original.xls"
         If My.Computer.FileSystem.FileExists(path) = False Then
             Ex.Workbooks.Add()
-            Ex.SaveWorkspace(path)
-            Ex.Quit()
+            Ex.ActiveWorkbook.SaveAs(path)
+            Ex.ActiveWorkbook.Close()
         End If
         ' Copy the template to the run file each time, so logging never writes into Original.xls
         ' and the previous run file is replaced.
@@ -59,7 +63,11 @@ hata_excel_ac:
         excel_drm = True
         tarih_gun = Now.Day
         tarih = Now.Day & " " & DateAndTime.Month(Date.Today) & " " & DateAndTime.Year(Date.Today)
-
+        Exit Sub
+hata:
+        MsgBox("Excel file not found !", MsgBoxStyle.Information, (Err.Number))
+        send_mode = 0
+        excel_drm = False
     End Sub
 
 

@@ -62,6 +62,8 @@ Partial Public Class Form1
                 End If
             End If
         Next
+        ' With no digits taken there is no cell to write, and a range of no columns is an error.
+        If data3 = 0 Then Exit Sub
         ' From here on, any error in the grid reads or the worksheet writes jumps to hata instead
         ' of being skipped.
         On Error GoTo hata

@@ -47,6 +47,8 @@ Partial Public Class Form1
             DataArray(0, t1) = (t2 * 256) + t3
             t1 += 1
         Next
+        ' With no value taken there is no cell to write, and a range of no columns is an error.
+        If t1 = 0 Then Exit Sub
         On Error GoTo errsave
         ' "Same Row" writes only row 1. Other modes write the block to row 1 and also to row
         ' NumericUpDown8.Value + 1.

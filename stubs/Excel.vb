@@ -2,11 +2,16 @@
 ' the interop assembly). It keeps only what Form1 calls: an application with workbooks of one
 ' worksheet, whose cells live in memory and are saved to, and opened from, a file of tab-separated
 ' text, one sheet row a line. Reading a range of several cells gives a 2-D Object array (zero-based).
+' As Excel does, an application that has quit answers no further call, and a range of no rows or
+' no columns is an error.
 Namespace Global.Microsoft.Office.Interop.Excel
 
     Public Class Application
         ''' <summary>Set by tests only: every cell read or write is refused as a busy Excel does.</summary>
         Friend Shared RefuseCalls As Boolean
+        ''' <summary>Set by tests only: Excel is not installed, so no application can be made.</summary>
+        Friend Shared Missing As Boolean
+        Friend HasQuit As Boolean
 
         Public Property Visible As Boolean
         Public Property ScreenUpdating As Boolean = True
@@ -14,6 +19,7 @@ Namespace Global.Microsoft.Office.Interop.Excel
         Public Property ActiveWorkbook As Workbook
 
         Public Sub New()
+            If Missing Then Throw New System.Runtime.InteropServices.COMException("Class not registered", -2147221164)
             Workbooks = New Workbooks(Me)
         End Sub
 
@@ -23,12 +29,9 @@ Namespace Global.Microsoft.Office.Interop.Excel
             End Get
         End Property
 
-        Public Sub SaveWorkspace(ByVal path As String)
-            ActiveWorkbook.SaveAs(path)
-        End Sub
-
         Public Sub Quit()
             ActiveWorkbook = Nothing
+            HasQuit = True
         End Sub
     End Class
 
@@ -49,6 +52,7 @@ Namespace Global.Microsoft.Office.Interop.Excel
         End Function
 
         Public Function Open(ByVal path As String) As Workbook
+            If owner.HasQuit Then Throw New System.Runtime.InteropServices.COMException("The object invoked has disconnected from its clients.", -2147417848)
             owner.ActiveWorkbook = New Workbook(owner, path)
             Dim sheet As Worksheet = owner.ActiveWorkbook.Sheets(0)
             Dim lines As String() = System.IO.File.ReadAllLines(path)
@@ -88,6 +92,10 @@ Namespace Global.Microsoft.Office.Interop.Excel
         Public Sub SaveAs(ByVal file As String)
             path = file
             Save()
+        End Sub
+
+        Public Sub Close()
+            Application.ActiveWorkbook = Nothing
         End Sub
     End Class
 
@@ -133,6 +141,7 @@ Namespace Global.Microsoft.Office.Interop.Excel
         End Property
 
         Public Function Resize(ByVal rows As Object, ByVal columns As Object) As Range
+            If CInt(rows) < 1 Or CInt(columns) < 1 Then Throw New System.Runtime.InteropServices.COMException("Application-defined or object-defined error", -2146827284)
             Return New Range(sheet, row, column, CInt(rows), CInt(columns))
         End Function
 

@@ -13,6 +13,7 @@ Public Class WorkbookTests
 
     Public Sub Dispose() Implements IDisposable.Dispose
         Microsoft.Office.Interop.Excel.Application.RefuseCalls = False
+        Microsoft.Office.Interop.Excel.Application.Missing = False
         File.Delete(Home & "Original.xls")
         File.Delete(Home & "Original_run.xls")
         If Directory.Exists(Home & "Data") Then Directory.Delete(Home & "Data", True)
@@ -44,11 +45,40 @@ Public Class WorkbookTests
     Public Sub StepSendsTheNextRowAndLogsItsReply()
         Harness.Run(Sub(form)
                         Prepare(form, "1 144 ", "Same Row")
+                        ' Without Excel the step says so and sends nothing; the next one sets the workbook up.
+                        Microsoft.Office.Interop.Excel.Application.Missing = True
+                        form.Button7.PerformClick()
+                        Microsoft.Office.Interop.Excel.Application.Missing = False
+                        Assert.Contains("Excel file not found !", Dialogs)
+                        Assert.False(form.Timer1.Enabled)
                         StepOnce(form)
                         Assert.Contains("AboutBox1", Dialogs.Skip(1))
                         Assert.Equal("400", Cell(form, 1, 2))
                         Assert.True(File.Exists(Home & "Original.xls"))
                         Assert.True(File.Exists(Home & "Original_run.xls"))
+                        ' A query typed wrong fails as itself, and the workbook logged so far stays.
+                        form.DataGridView1.Rows(1).Cells(0).Value = "1;3;x;1;"
+                        Dim workbook As Object = Field(form, "Ex")
+                        Assert.Throws(Of InvalidCastException)(Sub() form.Button7.PerformClick())
+                        Assert.Same(workbook, Field(form, "Ex"))
+                        Assert.Equal("400", Cell(form, 1, 2))
+                    End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ARowWithNoTagsIsPolledWithoutAWrite()
+        Harness.Run(Sub(form)
+                        For Each code As Integer In {1, 3}
+                            form.NumericUpDown2.Value = code
+                            form.Button5.PerformClick()
+                        Next
+                        form.DataGridView1.Rows(0).Cells(3).Value = 0
+                        form.DataGridView1.Rows(1).Cells(3).Value = 0
+                        StepOnce(form)
+                        form.Button7.PerformClick()
+                        Until(Function() form.DataGridView1.Rows(1).Cells(2).Value = "Good")
+                        Assert.DoesNotContain("Excel file not found !", Dialogs)
+                        Assert.True(Field(form, "excel_drm"))
                     End Sub)
     End Sub
 
@@ -105,11 +135,17 @@ Public Class WorkbookTests
                         form.Button5.PerformClick()
                         form.NumericUpDown2.Value = 3
                         form.Button5.PerformClick()
+                        form.NumericUpDown2.Value = 15
+                        form.NumericUpDown4.Value = 8
+                        form.Button5.PerformClick()
+                        form.DataGridView1.Rows(3).Cells(0).Value = "1;15;10;8;1;10000001 ;"
                         form.CheckBox3.Checked = True
                         form.Button4.PerformClick()
                         Until(Function() Field(form, "excel_drm"))
+                        ' The coil row's bits start at its own column, 7.
+                        Assert.Equal({"1", "0", "1"}, {Cell(form, 1, 7), Cell(form, 1, 8), Cell(form, 1, 14)})
                         Field(form, "Ex").Worksheets(1).Cells(1, 3).Resize(1, 2).Value = New Object(0, 1) {{7, 300}}
-                        Until(Function() Cell(form, 1, 5) = "7" And Cell(form, 1, 6) = "300")
+                        Until(Function() Cell(form, 1, 5) = "7" And Cell(form, 1, 6) = "300" And form.NumericUpDown8.Value > 1)
                         form.Button3.PerformClick()
                         Dim passes As Integer = form.NumericUpDown8.Value
                         Assert.True(passes > 1)
@@ -123,6 +159,10 @@ Public Class WorkbookTests
     Public Sub RowsTheBusyWorkbookRefusedAreWrittenLater()
         Harness.Run(Sub(form)
                         Prepare(form, "1 144 ", "Next Row")
+                        ' A second row, so that a refused pass has two refused writes of its number.
+                        form.Button5.PerformClick()
+                        form.CheckBox3.Checked = True
+                        form.CheckBox4.Checked = True
                         form.Button4.PerformClick()
                         Until(Function() form.NumericUpDown8.Value >= 3)
                         Microsoft.Office.Interop.Excel.Application.RefuseCalls = True
@@ -135,6 +175,7 @@ Public Class WorkbookTests
                         form.Button3.PerformClick()
                         Dim last As Integer = form.NumericUpDown8.Value + 1
                         Assert.All(Enumerable.Range(3, last - 3), Sub(row) Assert.Equal("400", Cell(form, row, 2)))
+                        Assert.All(Enumerable.Range(1, last - 1), Sub(row) Assert.Equal(CStr(row), Cell(form, row, 1)))
                     End Sub)
     End Sub
 
