@@ -314,7 +314,7 @@ L1:
 
         ' A bad field jumps to L1: text that is not a number, an index outside a combo's items, or
         ' a value outside a NumericUpDown's range. Fields already read keep their values, and
-        ' flex_cell_adres at atla is skipped.
+        ' flex_cell_adres at atla still gives the rows read their worksheet columns.
         On Error GoTo L1
 
         DataGridView1.Width = 316
@@ -576,7 +576,9 @@ atla:
         Exit Sub
 L1:
         MsgBox("Configure.flt file is wrong! Please check your set value")
-
+        ' A bad tag count stops flex_cell_adres at that row, without a second message.
+        On Error Resume Next
+        Resume atla
     End Sub
 
 

@@ -47,12 +47,14 @@ Public Class StartTests
 
     <Fact>
     Public Sub ABadSettingsFieldKeepsTheFieldsBeforeItAndSaysSo()
-        File.WriteAllText("configure.flt", "0%3%x%0%0%")
+        ' One query, then a retry count that is no number.
+        File.WriteAllText("configure.flt", "0%3%0%0%0%1000%10%0%1;3;0;1;%Same Row%1%" & String.Concat(Enumerable.Repeat("%%%", 15)) & "0%0%x%")
         Harness.StartDevice()
         Harness.Run(Sub(form)
                         Assert.Contains("Configure.flt file is wrong! Please check your set value", Dialogs)
                         Assert.Equal("COM1", form.ComboBox1.Text)
                         Assert.Equal("2400", form.ComboBox2.Text)
+                        Assert.Equal(2, form.DataGridView1.Rows(0).Cells(4).Value)
                         ' Code 3 at 0 is framed 01 03 00 00 00 01 84 0A: a byte above 127 crosses the link.
                         form.NumericUpDown2.Value = 3
                         form.NumericUpDown3.Value = 0
