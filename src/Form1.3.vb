@@ -263,12 +263,13 @@ Partial Public Class Form1
 
         End If
 
+        ' The counters start at zero before the write, so Timer1_Tick can tell silence from
+        ' incoming data and a quick reply is still counted.
+        receive_count = 0
+        receive_count_copy = 0
         SerialPort1.Write(data, 0, data.Length)
         Timer1.Interval = NumericUpDown5.Value
         Timer1.Enabled = True
-        ' The counters start at zero so Timer1_Tick can tell silence from incoming data.
-        receive_count = 0
-        receive_count_copy = 0
     End Sub
 
     Private Sub Timer1_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles Timer1.Tick

@@ -54,8 +54,12 @@ Partial Public Class Form1
                 ' jumps to L1.
                 DataGridView1.Rows(flex_satır_no - 1).Cells(2).Value = "Bad"
                 If send_mode = 3 Then
-                    Timer2.Interval = NumericUpDown7.Value
-                    Timer2.Enabled = True
+                    If NumericUpDown7.Value > 0 Then
+                        Timer2.Interval = NumericUpDown7.Value
+                        Timer2.Enabled = True
+                    Else
+                        Call send_again()
+                    End If
                 End If
             End If
             Exit Sub

@@ -361,15 +361,14 @@ a00:
                 Exit Sub
             End If
         End If
-        SerialPort1.Write((rcv_str), 0, rcv_str.Length)
-
-        ' The reply wait starts only after the write. The receive counters are cleared for the new
-        ' reply.
-        Timer1.Interval = NumericUpDown5.Value
-        Timer1.Enabled = True
-
+        ' The receive counters are cleared for the new reply before the write, so a quick reply is
+        ' still counted. The reply wait starts only after the write.
         receive_count = 0
         receive_count_copy = 0
+        SerialPort1.Write((rcv_str), 0, rcv_str.Length)
+
+        Timer1.Interval = NumericUpDown5.Value
+        Timer1.Enabled = True
 
         ' The labels describe the reply fields for codes 1 to 4, 6 and 16. Codes 5 and 15 keep the
         ' previous labels.
