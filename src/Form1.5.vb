@@ -453,8 +453,7 @@ Partial Public Class Form1
         End If
 
         ' If touching Ex fails because Excel is not open, execution jumps to selam and opens it
-        ' even when excel_drm is True. The handler ends there, so a later error here is not taken
-        ' for a closed workbook.
+        ' even when excel_drm is True.
         On Error GoTo selam
         Ex.ActiveWorkbook.Application.ScreenUpdating = True
 
@@ -462,8 +461,11 @@ Partial Public Class Form1
 selam:
             excel_ac()
         End If
-        On Error GoTo 0
         If excel_drm = False Then Exit Sub
+        ' From here a failing step, such as a query that is no number, is shown as itself instead of
+        ' opening the workbook again. GoTo -1 ends a jump to selam, so that this handler takes it.
+        On Error GoTo -1
+        On Error GoTo hata_send
 
 
 
@@ -481,7 +483,9 @@ selam:
         If Timer1.Enabled = False Then
             send_excelli()
         End If
-
+        Exit Sub
+hata_send:
+        MsgBox(Err.Description, MsgBoxStyle.Information, (Err.Number))
     End Sub
 
     Private Sub TextBox6_MouseClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles TextBox6.MouseClick

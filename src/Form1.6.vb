@@ -154,8 +154,6 @@ a00:
                     ' Any other workbook error stops sending through a04.
                     GoTo a04
                 End If
-                ' Later errors are not taken for a missing workbook.
-                On Error GoTo 0
             Else
                 ' With logging off, nothing stays queued.
                 error_cnt = 0

@@ -15,13 +15,17 @@ Partial Public Class Form1
 hata_excel_ac:
             excel_ac()
         End If
-        ' Later errors, such as in send_excelli, are not taken for a missing workbook.
-        On Error GoTo 0
         If excel_drm = False Then Exit Sub
+        ' From here a failing step, such as a query that is no number, is shown as itself instead of
+        ' setting the workbook up again.
+        On Error GoTo hata_send
         send_mode = 3
         PictureBox1.Visible = False
         PictureBox2.Visible = False
         If Timer1.Enabled = False Then send_excelli()
+        Exit Sub
+hata_send:
+        MsgBox(Err.Description, MsgBoxStyle.Information, (Err.Number))
     End Sub
     Private Sub excel_ac()
         ' A failing step ends the setup at hata, so excel_drm stays False and the next start tries

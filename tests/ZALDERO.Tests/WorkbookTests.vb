@@ -51,15 +51,22 @@ Public Class WorkbookTests
                         Microsoft.Office.Interop.Excel.Application.Missing = False
                         Assert.Contains("Excel file not found !", Dialogs)
                         Assert.False(form.Timer1.Enabled)
+                        ' A query typed wrong is shown as itself, on the step that opens the workbook and after.
+                        Dim wrong As String = "Conversion from string ""x"" to type 'Integer' is not valid."
+                        form.DataGridView1.Rows(0).Cells(0).Value = "1;3;x;1;"
+                        form.Button7.PerformClick()
+                        Assert.Contains(wrong, Dialogs)
+                        form.DataGridView1.Rows(0).Cells(0).Value = "1;3;5;1;"
                         StepOnce(form)
                         Assert.Contains("AboutBox1", Dialogs.Skip(1))
                         Assert.Equal("400", Cell(form, 1, 2))
                         Assert.True(File.Exists(Home & "Original.xls"))
                         Assert.True(File.Exists(Home & "Original_run.xls"))
-                        ' A query typed wrong fails as itself, and the workbook logged so far stays.
                         form.DataGridView1.Rows(1).Cells(0).Value = "1;3;x;1;"
                         Dim workbook As Object = Field(form, "Ex")
-                        Assert.Throws(Of InvalidCastException)(Sub() form.Button7.PerformClick())
+                        Dialogs.Clear()
+                        form.Button7.PerformClick()
+                        Assert.Contains(wrong, Dialogs)
                         Assert.Same(workbook, Field(form, "Ex"))
                         Assert.Equal("400", Cell(form, 1, 2))
                     End Sub)
