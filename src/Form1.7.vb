@@ -38,7 +38,8 @@ hata_send:
         path2 = Mid(path, 1, path.Length - 28) & "Original_run.xls"
         Dim path_DbLog As String
         path_DbLog = Mid(path, 1, path.Length - 28) & "Data\"
-        If Dir(path_DbLog, vbDirectory) = "" Then MkDir(path_DbLog)
+        ' Under Mono, Dir finds nothing in an empty folder, so the folder itself is looked for.
+        If My.Computer.FileSystem.DirectoryExists(path_DbLog) = False Then MkDir(path_DbLog)
         path = Mid(path, 1, path.Length - 28) & "Original.xls"
         If My.Computer.FileSystem.FileExists(path) = False Then
             Ex.Workbooks.Add()

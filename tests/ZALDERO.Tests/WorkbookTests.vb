@@ -91,6 +91,8 @@ Public Class WorkbookTests
 
     <Fact>
     Public Sub TheWorkbookIsSavedUnderTheDayOnClose()
+        ' A Data folder that is there and empty is taken as it is.
+        Directory.CreateDirectory(Home & "Data")
         Harness.Run(Sub(form)
                         Prepare(form, "0 9 ", "Same Row")
                         StepOnce(form)
