@@ -28,8 +28,8 @@ hata_send:
         MsgBox(Err.Description, MsgBoxStyle.Information, (Err.Number))
     End Sub
     Private Sub excel_ac()
-        ' A failing step ends the setup at hata, so excel_drm stays False and the next start tries
-        ' again.
+        ' A failing step up to the opening of the run copy ends the setup at hata, so excel_drm
+        ' stays False and the next start tries again.
         On Error GoTo hata
         Ex = New Microsoft.Office.Interop.Excel.ApplicationClass
 
@@ -56,6 +56,8 @@ hata_send:
         End If
 
         Ex.Workbooks.Open(path2)
+        ' The run copy is open: a failing header write is passed over and the setup goes on.
+        On Error Resume Next
         ' Reuse the saved header row from DataArray across one row of tag_sayısı + 1 columns, e.g.
         ' 5 tags fill A1:F1; the flag is cleared so this happens once.
         If excel_kaydettim = True Then
