@@ -137,8 +137,7 @@ Partial Public Class Form1
 
     Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button5.Click
 
-        Dim i, k, mod_, tam, gun As Integer
-        Dim str As String
+        Dim i, k, mod_ As Integer
 
         ' The limit check runs before the new row is added, so it does not count the new query's
         ' tags.
@@ -263,7 +262,6 @@ Partial Public Class Form1
     Friend Function tag_kontrol()
 
         Dim ii As Integer
-        Dim mesaj As String
 
         tag_sayısı = 0
 
@@ -283,8 +281,7 @@ Partial Public Class Form1
 
             If DataGridView1.RowCount = 16 Then
                 If tag_sayısı > 32 Then
-                    mesaj = "Max. Number Of Tag 32 ! Your Tag " & tag_sayısı
-                    MsgBox(mesaj)
+                    MsgBox("Max. Number Of Tag 32 ! Your Tag " & tag_sayısı)
                     Return False
                 End If
             End If
@@ -292,8 +289,7 @@ Partial Public Class Form1
 
             If DataGridView1.RowCount = 32 Then
                 If tag_sayısı > 128 Then
-                    mesaj = "Max. Number Of Tag 128 ! Your Tag " & tag_sayısı
-                    MsgBox(mesaj)
+                    MsgBox("Max. Number Of Tag 128 ! Your Tag " & tag_sayısı)
                     Return False
                 End If
             End If
@@ -301,8 +297,7 @@ Partial Public Class Form1
 
             If DataGridView1.RowCount = 64 Then
                 If tag_sayısı > 512 Then
-                    mesaj = "Max. Number Of Tag 512 ! Your Tag " & tag_sayısı
-                    MsgBox(mesaj)
+                    MsgBox("Max. Number Of Tag 512 ! Your Tag " & tag_sayısı)
                     Return False
                 End If
             End If
@@ -310,8 +305,7 @@ Partial Public Class Form1
 
             If DataGridView1.RowCount = 128 Then
                 If tag_sayısı > 1024 Then
-                    mesaj = "Max. Number Of Tag 1024 ! Your Tag " & tag_sayısı
-                    MsgBox(mesaj)
+                    MsgBox("Max. Number Of Tag 1024 ! Your Tag " & tag_sayısı)
                     Return False
                 End If
             End If

@@ -228,15 +228,13 @@ L1:
     Public Function CRC_16(ByVal Byt_array() As Byte, ByVal Byte_ad As Integer) As Long
 
         Dim I As Byte
-        Dim J, temp As Byte
-        Dim LastCRC, crc As UInt16
+        Dim J As Byte
+        Dim crc As UInt16
 
-        I = 0
         crc = 65535
 
         For I = 0 To Byte_ad - 1
-            LastCRC = crc
-            crc = LastCRC Xor Byt_array(I)
+            crc = crc Xor Byt_array(I)
             J = 0
             Do
                 If (crc And &H1) <> 0 Then

@@ -304,9 +304,8 @@ Partial Public Class Form1
                 Else
                     Timer1.Interval = NumericUpDown5.Value
                     flex_satır_no = flex_satır_no - 1
-                    Dim smg3 As String
                     ' Pending input is read out before the retry so it is not taken as the reply.
-                    smg3 = SerialPort1.ReadExisting()
+                    SerialPort1.ReadExisting()
                     send_excelli()
                 End If
 

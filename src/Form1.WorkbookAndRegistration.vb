@@ -18,8 +18,6 @@ Partial Public Class Form1
     ''' </summary>
     Private Sub excel_yaz_code_15(ByVal i3 As Integer, ByVal byt_cnt As Integer)
 
-        Dim zz As Integer
-        Dim jj As Integer
         Dim excel_say As Integer
         Dim excel_say2 As Integer
         Dim text_code As String
@@ -95,7 +93,6 @@ L1:
     ''' </summary>
     Private Sub excel_yaz_code_16(ByVal i3 As Integer, ByVal byt_cnt As Integer)
 
-        Dim zz As Integer
         Dim reg_yuksek As Integer
         Dim excel_say2 As Integer
         Dim text_code As String
@@ -198,7 +195,7 @@ L1:
                 MsgBox("Maximum number of file !")
                 Exit Sub
             End If
-            dizin = dizin & CStr(sayı) & ".xls"
+            dizin = dizin & sayı & ".xls"
         Loop
 
         excel_kaydettim = True
