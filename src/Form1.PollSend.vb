@@ -15,8 +15,8 @@ Partial Public Class Form1
         Dim crc As Long
         Dim sayi As Integer
         Dim sayi2 As Integer, deger As Integer, snd_hex As Integer
-        Dim i As Integer, x As Integer, adr_bas As Integer, adr_bit As Integer, z As Integer, snd_str As String, rcv_str As String, dat_str As String, bit_str As String, j As Integer, co_fc_e As Integer, m As Integer, t_yap As Boolean
-        Dim d(254) As Byte
+        Dim i As Integer, x As Integer, adr_bas As Integer, adr_bit As Integer, z As Integer, snd_str As String, data As String, dat_str As String, bit_str As String, j As Integer, function_code As Integer, m As Integer, t_yap As Boolean
+        Dim data_bytes(254) As Byte
 
         TextBox11.Text = ""
         ' The first empty row, or running past the last row, ends the command table. Polling wraps
@@ -170,7 +170,7 @@ a00:
         snd_str = DataGridView1.Rows(flex_satır_no - 1).Cells(0).Value
         For i = 1 To snd_str.Length
             If Mid(snd_str, i, 1) = ";" Then
-                rcv_str = Chr(CInt(Mid(snd_str, 1, i - 1)))
+                data = Chr(CInt(Mid(snd_str, 1, i - 1)))
                 Exit For
             End If
         Next i
@@ -178,8 +178,8 @@ a00:
         x = i + 1
         For i = x To snd_str.Length
             If Mid(snd_str, i, 1) = ";" Then
-                co_fc_e = CInt(Mid(snd_str, x, i - x))
-                rcv_str = rcv_str & Chr(co_fc_e)
+                function_code = CInt(Mid(snd_str, x, i - x))
+                data = data & Chr(function_code)
                 Exit For
             End If
         Next i
@@ -193,7 +193,7 @@ a00:
                 ' > 385, m becomes 1, giving bytes 1 and 129.
                 m = sayi / 256
                 If m * 256 > sayi Then m = m - 1
-                rcv_str = rcv_str & Chr(m) & Chr(sayi - m * 256)
+                data = data & Chr(m) & Chr(sayi - m * 256)
                 Exit For
             End If
         Next i
@@ -201,13 +201,13 @@ a00:
         x = i + 1
 
         ' Codes 1 to 4 add a 16-bit quantity field, high byte first.
-        If co_fc_e = 1 Or co_fc_e = 2 Or co_fc_e = 3 Or co_fc_e = 4 Then
+        If function_code = 1 Or function_code = 2 Or function_code = 3 Or function_code = 4 Then
             For i = x To snd_str.Length
                 If Mid(snd_str, i, 1) = ";" Then
                     sayi = CInt(Mid(snd_str, x, i - x))
                     m = sayi / 256
                     If m * 256 > sayi Then m = m - 1
-                    rcv_str = rcv_str & Chr(m) & Chr(sayi - m * 256)
+                    data = data & Chr(m) & Chr(sayi - m * 256)
                     Exit For
                 End If
             Next i
@@ -216,13 +216,13 @@ a00:
 
         ' Codes 15 and 16 add a 16-bit quantity and then a one-byte count. The count is kept in
         ' sayi2 for the workbook calls below.
-        If co_fc_e = 15 Or co_fc_e = 16 Then
+        If function_code = 15 Or function_code = 16 Then
             For i = x To snd_str.Length
                 If Mid(snd_str, i, 1) = ";" Then
                     sayi = CInt(Mid(snd_str, x, i - x))
                     m = sayi / 256
                     If m * 256 > sayi Then m = m - 1
-                    rcv_str = rcv_str & Chr(m) & Chr(sayi - m * 256)
+                    data = data & Chr(m) & Chr(sayi - m * 256)
                     Exit For
                 End If
             Next i
@@ -230,14 +230,14 @@ a00:
             For i = x To snd_str.Length
                 If Mid(snd_str, i, 1) = ";" Then
                     sayi2 = CInt(Mid(snd_str, x, i - x))
-                    rcv_str = rcv_str & Chr(sayi2)
+                    data = data & Chr(sayi2)
                     Exit For
                 End If
             Next i
             x = i + 1
         End If
 
-        If co_fc_e = 5 Or co_fc_e = 6 Then
+        If function_code = 5 Or function_code = 6 Then
             ' The row is read again after this call so the frame uses the cell as it stands once
             ' the call returns.
             Call excel_yaz_code_6(x)
@@ -261,16 +261,16 @@ a00:
                     deger = CInt(Mid(dat_str, adr_bit, j - adr_bit)) : Exit For
                 End If
             Next j
-            If co_fc_e = 5 Then
+            If function_code = 5 Then
                 ' For code 5, any nonzero pair is sent as 255, 0 and only 0, 0 is sent as given.
                 If (adr_bas + deger) <> 0 Then
                     adr_bas = 255 : deger = 0
                 End If
             End If
-            rcv_str = rcv_str & Chr(adr_bas) & Chr(deger)
+            data = data & Chr(adr_bas) & Chr(deger)
         End If
 
-        If co_fc_e = 15 Then
+        If function_code = 15 Then
             Call excel_yaz_code_15(x, sayi2)
 
             snd_str = DataGridView1.Rows(flex_satır_no - 1).Cells(0).Value
@@ -294,13 +294,13 @@ a00:
                 snd_hex = CDbl(Mid(bit_str, 1, 1)) * 128 + CDbl(Mid(bit_str, 2, 1)) * 64 + CDbl(Mid(bit_str, 3, 1)) * 32 + CDbl(Mid(bit_str, 4, 1)) * 16
                 snd_hex = snd_hex + CDbl(Mid(bit_str, 5, 1)) * 8 + CDbl(Mid(bit_str, 6, 1)) * 4 + CDbl(Mid(bit_str, 7, 1)) * 2 + CDbl(Mid(bit_str, 8, 1))
 
-                rcv_str = rcv_str & Chr(snd_hex)
+                data = data & Chr(snd_hex)
 
                 z = j + 1
             Loop Until j >= dat_str.Length
         End If
 
-        If co_fc_e = 16 Then
+        If function_code = 16 Then
             Call excel_yaz_code_16(x, sayi2)
 
             snd_str = DataGridView1.Rows(flex_satır_no - 1).Cells(0).Value
@@ -325,7 +325,7 @@ a00:
                     End If
                 Next j
 
-                rcv_str = rcv_str & Chr(adr_bas) & Chr(deger)
+                data = data & Chr(adr_bas) & Chr(deger)
 
                 z = j + 1
                 j = z
@@ -333,20 +333,20 @@ a00:
             Loop Until j >= dat_str.Length
         End If
 
-        ' d holds 255 bytes, so the frame before the checksum must not be longer than that.
-        For i = 1 To rcv_str.Length
-            d(i - 1) = Asc(Mid(rcv_str, i, 1))
+        ' data_bytes holds 255 bytes, so the frame before the checksum must not be longer than that.
+        For i = 1 To data.Length
+            data_bytes(i - 1) = Asc(Mid(data, i, 1))
         Next
 
-        crc = CRC_16(d, rcv_str.Length)
+        crc = CRC_16(data_bytes, data.Length)
         ' The checksum bytes are appended low byte first, then high byte. TextBox1 shows them in
         ' that same order.
         j = crc \ 256
         If j * 256 > crc Then j = j - 1
         TextBox1.Text = Hex((crc - j * 256)) & Hex(j)                                         'crc register'ının kendi içinde byte sırasını değiştirdi
-        rcv_str = rcv_str & Chr((crc - j * 256)) & Chr(j)                               'gerekliyse swap'lı göndereceğiz
+        data = data & Chr(crc - j * 256) & Chr(j)                               'gerekliyse swap'lı göndereceğiz
 
-        TextBox9.Text = rcv_str.Length
+        TextBox9.Text = data.Length
 
         ' The port is opened on first use with the name in ComboBox1. If opening fails, the sub
         ' exits before the timer starts, so no reply is awaited.
@@ -363,22 +363,22 @@ a00:
         ' still counted. The reply wait starts only after the write.
         receive_count = 0
         receive_count_copy = 0
-        SerialPort1.Write((rcv_str), 0, rcv_str.Length)
+        SerialPort1.Write(data, 0, data.Length)
 
         Timer1.Interval = NumericUpDown5.Value
         Timer1.Enabled = True
 
         ' The labels describe the reply fields for codes 1 to 4, 6 and 16. Codes 5 and 15 keep the
         ' previous labels.
-        If co_fc_e = 1 Or co_fc_e = 2 Or co_fc_e = 3 Or co_fc_e = 4 Then
+        If function_code = 1 Or function_code = 2 Or function_code = 3 Or function_code = 4 Then
             Label7.Text = "Byte Count:"
             Label10.Text = "Rcv String:"
         End If
-        If co_fc_e = 6 Then
+        If function_code = 6 Then
             Label7.Text = "Start Adr :"
             Label10.Text = "Rcv String:"
         End If
-        If co_fc_e = 16 Then
+        If function_code = 16 Then
             Label7.Text = "Start Adr :"
             Label10.Text = "N.of Regis.:"
         End If

@@ -15,7 +15,7 @@ Partial Public Class Form1
     Private Sub receive()
 
 
-        Dim recieve_buffer As String
+        Dim receive_buffer As String
         Dim cnt_1 As Integer
 
 
@@ -24,10 +24,10 @@ Partial Public Class Form1
         ' ReadExisting returns only what is buffered right now, so the whole reply must already
         ' have arrived. Every field below is found by its position in this one string, using
         ' 1-based Mid.
-        recieve_buffer = SerialPort1.ReadExisting
+        receive_buffer = SerialPort1.ReadExisting
         ' Asc of an empty string raises an error, so an empty read goes straight to L1.
-        TextBox3.Text = Asc(Mid(recieve_buffer, 1, 1))
-        TextBox4.Text = Asc(Mid(recieve_buffer, 2, 1))
+        TextBox3.Text = Asc(Mid(receive_buffer, 1, 1))
+        TextBox4.Text = Asc(Mid(receive_buffer, 2, 1))
 
 
         Dim CRC_hex(254) As Byte
@@ -40,11 +40,11 @@ Partial Public Class Form1
         ' A 5-char reply is taken as an exception reply: address, function, exception code and two
         ' CRC chars. Its CRC is not checked, it always counts as bad, and the port is left open in
         ' every mode.
-        If recieve_buffer.Length = 5 Then
+        If receive_buffer.Length = 5 Then
 
-            If Asc(Mid(recieve_buffer, 3, 1)) = 1 Then TextBox11.Text = "Function code error !"
-            If Asc(Mid(recieve_buffer, 3, 1)) = 2 Then TextBox11.Text = "Wrong Registers !"
-            If Asc(Mid(recieve_buffer, 3, 1)) = 3 Then TextBox11.Text = "Out of limit !"
+            If Asc(Mid(receive_buffer, 3, 1)) = 1 Then TextBox11.Text = "Function code error !"
+            If Asc(Mid(receive_buffer, 3, 1)) = 2 Then TextBox11.Text = "Wrong Registers !"
+            If Asc(Mid(receive_buffer, 3, 1)) = 3 Then TextBox11.Text = "Out of limit !"
 
             PictureBox2.Visible = True
             PictureBox1.Visible = False
@@ -69,18 +69,18 @@ Partial Public Class Form1
         ' error. The data runs from char 4 up to Length - 2, and each byte is shown on its own in
         ' decimal, not joined into 16-bit registers.
         If TextBox4.Text = 3 Or TextBox4.Text = 4 Then
-            TextBox5.Text = Asc(Mid(recieve_buffer, 3, 1))
+            TextBox5.Text = Asc(Mid(receive_buffer, 3, 1))
             TextBox6.Text = ""
-            For cnt_1 = 4 To (recieve_buffer.Length - 2)
-                TextBox6.Text = TextBox6.Text & Asc(Mid(recieve_buffer, cnt_1, 1)) & " "
+            For cnt_1 = 4 To (receive_buffer.Length - 2)
+                TextBox6.Text = TextBox6.Text & Asc(Mid(receive_buffer, cnt_1, 1)) & " "
             Next cnt_1
         End If
 
         If TextBox4.Text = 1 Or TextBox4.Text = 2 Then
-            TextBox5.Text = Asc(Mid(recieve_buffer, 3, 1))
+            TextBox5.Text = Asc(Mid(receive_buffer, 3, 1))
             TextBox6.Text = ""
-            For cnt_1 = 4 To (recieve_buffer.Length - 2)
-                temp_data = Asc(Mid(recieve_buffer, cnt_1, 1))
+            For cnt_1 = 4 To (receive_buffer.Length - 2)
+                temp_data = Asc(Mid(receive_buffer, cnt_1, 1))
                 ' Eight Mod and \ steps take the bits low first and prepend each one, so the byte
                 ' reads most significant bit first: 5 becomes "00000101".
                 For i = 0 To 7
@@ -99,33 +99,33 @@ Partial Public Class Form1
             ' Asc uses only the first char of Mid(...,3,2), so this is byte3 * 256 + byte4. For
             ' example, bytes 0 and 10 give 10. A 255 at position 5 shows as 1; anything else shows
             ' as 0.
-            TextBox5.Text = Asc(Mid(recieve_buffer, 3, 2)) * 256 + Asc(Mid(recieve_buffer, 4, 2))
-            If Asc(Mid(recieve_buffer, 5, 1)) = 255 Then TextBox6.Text = 1 Else TextBox6.Text = 0
+            TextBox5.Text = Asc(Mid(receive_buffer, 3, 2)) * 256 + Asc(Mid(receive_buffer, 4, 2))
+            If Asc(Mid(receive_buffer, 5, 1)) = 255 Then TextBox6.Text = 1 Else TextBox6.Text = 0
         End If
 
         If TextBox4.Text = 6 Then
-            TextBox5.Text = Asc(Mid(recieve_buffer, 3, 2)) * 256 + Asc(Mid(recieve_buffer, 4, 2))
-            TextBox6.Text = Asc(Mid(recieve_buffer, 5, 1)) & " " & Asc(Mid(recieve_buffer, 6, 1)) & " "
+            TextBox5.Text = Asc(Mid(receive_buffer, 3, 2)) * 256 + Asc(Mid(receive_buffer, 4, 2))
+            TextBox6.Text = Asc(Mid(receive_buffer, 5, 1)) & " " & Asc(Mid(receive_buffer, 6, 1)) & " "
         End If
 
         If TextBox4.Text = 15 Or TextBox4.Text = 16 Then
-            TextBox5.Text = Asc(Mid(recieve_buffer, 3, 2)) * 256 + Asc(Mid(recieve_buffer, 4, 2))
+            TextBox5.Text = Asc(Mid(receive_buffer, 3, 2)) * 256 + Asc(Mid(receive_buffer, 4, 2))
             ' Same address calculation; bytes 5 and 6 give the count the same way.
-            TextBox6.Text = (Asc(Mid(recieve_buffer, 5, 2)) * 256 + Asc(Mid(recieve_buffer, 6, 2))) & " "
+            TextBox6.Text = (Asc(Mid(receive_buffer, 5, 2)) * 256 + Asc(Mid(receive_buffer, 6, 2))) & " "
         End If
 
         ' The last two chars are the received CRC, low byte then high, each as unpadded Hex.
-        TextBox7.Text = Hex(Asc(Mid(recieve_buffer, recieve_buffer.Length - 1, 1)))
-        TextBox7.Text = TextBox7.Text & Hex(Asc(Mid(recieve_buffer, recieve_buffer.Length, 1)))
+        TextBox7.Text = Hex(Asc(Mid(receive_buffer, receive_buffer.Length - 1, 1)))
+        TextBox7.Text = TextBox7.Text & Hex(Asc(Mid(receive_buffer, receive_buffer.Length, 1)))
 
         ' The CRC covers everything except the two CRC chars. CRC_hex holds 255 bytes, so a longer
         ' reply raises an error and goes to L1.
-        For cnt_1 = 1 To (recieve_buffer.Length - 2)
-            CRC_hex(cnt_1 - 1) = Asc(Mid(recieve_buffer, cnt_1, 1))
+        For cnt_1 = 1 To (receive_buffer.Length - 2)
+            CRC_hex(cnt_1 - 1) = Asc(Mid(receive_buffer, cnt_1, 1))
         Next cnt_1
 
 
-        crc = CRC_16(CRC_hex, recieve_buffer.Length - 2)
+        crc = CRC_16(CRC_hex, receive_buffer.Length - 2)
         temp = crc \ 256
         ' The reply carries the CRC low byte first, so the low byte is printed first to match
         ' TextBox7. Example: crc = &H0A84 gives temp = 10 and low = 132, so the text is "84" & "A"
@@ -251,7 +251,7 @@ L1:
 
     Private Sub Form1_FormClosed(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
         Dim Uzunlukl As Integer
-        Dim cell33 As String
+        Dim config_line As String
 
         If SerialPort1.IsOpen Then SerialPort1.Close()
 
@@ -259,48 +259,48 @@ L1:
         ' three cells per grid row, CheckBox1, CheckBox2, NumericUpDown9, CheckBox3, CheckBox4,
         ' NumericUpDown10. Form1_Load reads them back in this exact order, so a field must be
         ' added or moved in both places. A "%" inside any value shifts every later field.
-        cell33 = ComboBox1.SelectedIndex & "%" & ComboBox2.SelectedIndex & "%" & ComboBox3.SelectedIndex & "%" & ComboBox4.SelectedIndex & "%" & ComboBox5.SelectedIndex & "%"
-        cell33 = cell33 & NumericUpDown5.Value & "%" & NumericUpDown6.Value & "%" & NumericUpDown7.Value & "%"
+        config_line = ComboBox1.SelectedIndex & "%" & ComboBox2.SelectedIndex & "%" & ComboBox3.SelectedIndex & "%" & ComboBox4.SelectedIndex & "%" & ComboBox5.SelectedIndex & "%"
+        config_line = config_line & NumericUpDown5.Value & "%" & NumericUpDown6.Value & "%" & NumericUpDown7.Value & "%"
 
         ' Cells 0, 1 and 3 are saved; the status in cell 2 is not. Load reads back as many rows as
         ' its own RowCount of 16, so the two counts must match.
         For Uzunlukl = 0 To DataGridView1.RowCount - 1
-            cell33 = cell33 & DataGridView1.Rows(Uzunlukl).Cells(0).Value & "%" & DataGridView1.Rows(Uzunlukl).Cells(1).Value & "%" & DataGridView1.Rows(Uzunlukl).Cells(3).Value & "%"
+            config_line = config_line & DataGridView1.Rows(Uzunlukl).Cells(0).Value & "%" & DataGridView1.Rows(Uzunlukl).Cells(1).Value & "%" & DataGridView1.Rows(Uzunlukl).Cells(3).Value & "%"
         Next Uzunlukl
 
         If CheckBox1.Checked = True Then
-            cell33 = cell33 & "1%"
+            config_line = config_line & "1%"
         Else
-            cell33 = cell33 & "0%"
+            config_line = config_line & "0%"
         End If
 
         If CheckBox2.Checked = True Then
-            cell33 = cell33 & "1%"
+            config_line = config_line & "1%"
         Else
-            cell33 = cell33 & "0%"
+            config_line = config_line & "0%"
         End If
 
-        cell33 = cell33 & NumericUpDown9.Value & "%"
+        config_line = config_line & NumericUpDown9.Value & "%"
 
         If CheckBox3.Checked = True Then
-            cell33 = cell33 & "1%"
+            config_line = config_line & "1%"
         Else
-            cell33 = cell33 & "0%"
+            config_line = config_line & "0%"
         End If
 
         If CheckBox4.Checked = True Then
-            cell33 = cell33 & "1%"
+            config_line = config_line & "1%"
         Else
-            cell33 = cell33 & "0%"
+            config_line = config_line & "0%"
         End If
 
-        cell33 = cell33 & NumericUpDown10.Value & "%"
+        config_line = config_line & NumericUpDown10.Value & "%"
 
         ' The path is relative, so the file goes to the current working directory, where
         ' Form1_Load also looks.
         FileOpen(1, "configure.flt", OpenMode.Output)
 
-        PrintLine(1, cell33)
+        PrintLine(1, config_line)
 
         FileClose(1)
 

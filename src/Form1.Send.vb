@@ -30,7 +30,7 @@ Partial Public Class Form1
         Dim crc As Long
         Dim data As String
         Dim str As String
-        Dim smg(254) As Byte
+        Dim data_bytes(254) As Byte
 
         If NumericUpDown2.Value <> 1 And NumericUpDown2.Value <> 2 And NumericUpDown2.Value <> 3 And NumericUpDown2.Value <> 4 And NumericUpDown2.Value <> 5 And NumericUpDown2.Value <> 6 And NumericUpDown2.Value <> 15 And NumericUpDown2.Value <> 16 Then
             MsgBox("This software only support function code 1-2-3-4-5-6-15-16")
@@ -228,12 +228,12 @@ Partial Public Class Form1
 
         End If
 
-        ' smg holds 255 bytes, so the frame without its CRC must not be longer than that.
+        ' data_bytes holds 255 bytes, so the frame without its CRC must not be longer than that.
         For i = 1 To data.Length
-            smg(i - 1) = Asc(Mid(data, i, 1))
+            data_bytes(i - 1) = Asc(Mid(data, i, 1))
         Next
 
-        crc = CRC_16(smg, data.Length)
+        crc = CRC_16(data_bytes, data.Length)
 
         j = crc \ 256
 

@@ -246,7 +246,7 @@ hata:
         End If
     End Sub
 
-    Private Sub Button1_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         send_mode = 0
         PictureBox1.Visible = False
         PictureBox2.Visible = False
