@@ -12,25 +12,25 @@ Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
     ''' <summary>
-    ''' Rebuilds the text of the selected grid row from coil cells: it keeps the first i3-1
+    ''' Rebuilds the text of the selected grid row from coil cells: it keeps the first data_start-1
     ''' characters, then writes each cell as one bit character. Example: byt_cnt 2 reads 16 cells
     ''' and appends "10100000 00000001 ;".
     ''' </summary>
-    Private Sub excel_yaz_code_15(ByVal i3 As Integer, ByVal byt_cnt As Integer)
+    Private Sub excel_yaz_code_15(ByVal data_start As Integer, ByVal byt_cnt As Integer)
 
         Dim excel_say As Integer
         Dim excel_say2 As Integer
         Dim text_code As String
-        Dim satır_sayısı As Integer
+        Dim column_offset As Integer
         Dim bilgi_code As String
 
         On Error Resume Next
 
         'satır sayısu header row 11-1=10 data row start 
 
-        satır_sayısı = DataGridView1.Rows.Item(flex_satır_no - 1).Cells(4).Value - 2
+        column_offset = DataGridView1.Rows.Item(flex_satır_no - 1).Cells(4).Value - 2
         text_code = DataGridView1.Rows.Item(flex_satır_no - 1).Cells(0).Value
-        text_code = Mid(text_code, 1, i3 - 1)
+        text_code = Mid(text_code, 1, data_start - 1)
 
         On Error GoTo L1
 
@@ -39,9 +39,9 @@ L3:
         ' "Same Row" reads from sheet row 1; otherwise it reads from the row one below
         ' NumericUpDown8.
         If DataGridView1.Rows.Item(flex_satır_no - 1).Cells(1).Value = "Same Row" Then
-            bilgi_code = Ex.Worksheets(1).Cells(1, satır_sayısı + 2).Value
+            bilgi_code = Ex.Worksheets(1).Cells(1, column_offset + 2).Value
         Else
-            bilgi_code = Ex.Worksheets(1).Cells(NumericUpDown8.Value + 1, satır_sayısı + 2).Value
+            bilgi_code = Ex.Worksheets(1).Cells(NumericUpDown8.Value + 1, column_offset + 2).Value
         End If
 
         ' Any non-numeric or empty cell counts as 0, and any nonzero number counts as 1, so each
@@ -55,7 +55,7 @@ L3:
         End If
 
         text_code = text_code & bilgi_code
-        satır_sayısı = satır_sayısı + 1
+        column_offset = column_offset + 1
 
         ' Eight cells make one byte. The counter resets so that the next byte again takes eight.
         excel_say2 = excel_say2 + 1
@@ -91,30 +91,30 @@ L1:
     ''' Same as the coil version, but each cell is one 16-bit register, written as "high low "
     ''' bytes.
     ''' </summary>
-    Private Sub excel_yaz_code_16(ByVal i3 As Integer, ByVal byt_cnt As Integer)
+    Private Sub excel_yaz_code_16(ByVal data_start As Integer, ByVal byt_cnt As Integer)
 
         Dim reg_yuksek As Integer
         Dim excel_say2 As Integer
         Dim text_code As String
-        Dim satır_sayısı As Integer
+        Dim column_offset As Integer
         Dim bilgi_code As String
 
         On Error Resume Next
 
         'satır sayısu header row 11-1=10 data row start 
 
-        satır_sayısı = DataGridView1.Rows.Item(flex_satır_no - 1).Cells(4).Value - 2
+        column_offset = DataGridView1.Rows.Item(flex_satır_no - 1).Cells(4).Value - 2
         text_code = DataGridView1.Rows.Item(flex_satır_no - 1).Cells(0).Value
-        text_code = Mid(text_code, 1, i3 - 1)
+        text_code = Mid(text_code, 1, data_start - 1)
 
         On Error GoTo L1
 
 L3:
 
         If DataGridView1.Rows.Item(flex_satır_no - 1).Cells(1).Value = "Same Row" Then
-            bilgi_code = Ex.Worksheets(1).Cells(1, satır_sayısı + 2).Value
+            bilgi_code = Ex.Worksheets(1).Cells(1, column_offset + 2).Value
         Else
-            bilgi_code = Ex.Worksheets(1).Cells(NumericUpDown8.Value + 1, satır_sayısı + 2).Value
+            bilgi_code = Ex.Worksheets(1).Cells(NumericUpDown8.Value + 1, column_offset + 2).Value
         End If
 
         If Not IsNumeric(bilgi_code) Then
@@ -132,7 +132,7 @@ L3:
         If ((reg_yuksek) * 256 > bilgi_code) Then reg_yuksek = reg_yuksek - 1
 
         text_code = text_code & reg_yuksek & " " & bilgi_code - (reg_yuksek * 256) & " "
-        satır_sayısı = satır_sayısı + 1
+        column_offset = column_offset + 1
         ' Each register counts as two bytes, so an odd byt_cnt still reads one extra register.
         excel_say2 = excel_say2 + 2
         If (byt_cnt > excel_say2) Then GoTo L3

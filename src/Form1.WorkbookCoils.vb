@@ -27,43 +27,44 @@ Partial Public Class Form1
         ' not stop the loop.
         On Error Resume Next
         Dim i As Integer
-        Dim data, data2, data3, data4 As Integer
+        Dim digit_limit, column_offset, digit_count, digit As Integer
         ' flex_satır_no is 1-based and the grid is 0-based, so grid row flex_satır_no - 1 holds
         ' this row's settings. Cells(3) is the digit limit. If it is empty or will not convert,
-        ' data stays 0 and no digits are taken.
-        data = DataGridView1.Rows(flex_satır_no - 1).Cells(3).Value
+        ' digit_limit stays 0 and no digits are taken.
+        digit_limit = DataGridView1.Rows(flex_satır_no - 1).Cells(3).Value
         ' Cells(4) holds the first worksheet column. The 2 taken off here is added back at every
         ' write, so Cells(4) = 5 writes from column 5 (E) while buffer_excel receives 3. If this
-        ' line fails, data2 stays 0 and the writes start at column 2.
-        data2 = DataGridView1.Rows(flex_satır_no - 1).Cells(4).Value - 2
-        data4 = 1
-        ' data3 is a local Integer, so every call starts counting at 0 and fills DataArray from
-        ' column 0. Values left from an earlier call are never appended to.
+        ' line fails, column_offset stays 0 and the writes start at column 2.
+        column_offset = DataGridView1.Rows(flex_satır_no - 1).Cells(4).Value - 2
+        digit = 1
+        ' digit_count is a local Integer, so every call starts counting at 0 and fills DataArray
+        ' from column 0. Values left from an earlier call are never appended to.
         For i = 1 To TextBox6.Text.Length
-            ' The limit is checked before each character, so exactly data digits are taken and the
-            ' rest of the text is ignored. With data at 0 or below the loop leaves at once.
-            ' Example: text "V=1234" with data = 3 stores 1, 2, 3, and the 4 is never read.
-            If data <= data3 Then
+            ' The limit is checked before each character, so exactly digit_limit digits are taken
+            ' and the rest of the text is ignored. With digit_limit at 0 or below the loop leaves at
+            ' once. Example: text "V=1234" with digit_limit = 3 stores 1, 2, 3, and the 4 is never
+            ' read.
+            If digit_limit <= digit_count Then
                 Exit For
             Else
                 ' Characters are tested one at a time, so a multi-digit number in the text is
                 ' split into single digits, one per cell. Non-numeric characters are dropped
                 ' without leaving a gap.
                 If IsNumeric(Mid(TextBox6.Text, i, 1)) Then
-                    data4 = Mid(TextBox6.Text, i, 1)
-                    ' Only row 0 of DataArray is used, at index data3. The array needs at least
-                    ' data columns in its second dimension. A store past its end is skipped by
-                    ' Resume Next.
-                    DataArray(0, data3) = data4
-                    ' This also runs when the store above was skipped, so data3 counts accepted
-                    ' characters, not successful stores. data3 is the width used for every write
-                    ' below and is what tag_buffer receives.
-                    data3 = data3 + 1
+                    digit = Mid(TextBox6.Text, i, 1)
+                    ' Only row 0 of DataArray is used, at index digit_count. The array needs at
+                    ' least digit_limit columns in its second dimension. A store past its end is
+                    ' skipped by Resume Next.
+                    DataArray(0, digit_count) = digit
+                    ' This also runs when the store above was skipped, so digit_count counts
+                    ' accepted characters, not successful stores. digit_count is the width used for
+                    ' every write below and is what tag_buffer receives.
+                    digit_count = digit_count + 1
                 End If
             End If
         Next
         ' With no digits taken there is no cell to write, and a range of no columns is an error.
-        If data3 = 0 Then Exit Sub
+        If digit_count = 0 Then Exit Sub
         ' From here on, any error in the grid reads or the worksheet writes jumps to hata instead
         ' of being skipped.
         On Error GoTo hata
@@ -71,17 +72,17 @@ Partial Public Class Form1
         ' other value, "Next Row" included, writes two rows and can reach buffer_excel.
         If DataGridView1.Rows(flex_satır_no - 1).Cells(1).Value = "Same Row" Then
             ' Ex.Worksheets(1) is the first sheet of whichever workbook Excel has active.
-            ' Resize(1, data3) limits the write to the digits parsed in this call. Entries of
-            ' DataArray past data3 left from an earlier, longer text fall outside the range and
-            ' are not written.
-            Ex.Worksheets(1).cells(1, data2 + 2).Resize(1, data3).Value = DataArray
+            ' Resize(1, digit_count) limits the write to the digits parsed in this call. Entries of
+            ' DataArray past digit_count left from an earlier, longer text fall outside the range
+            ' and are not written.
+            Ex.Worksheets(1).cells(1, column_offset + 2).Resize(1, digit_count).Value = DataArray
         Else
             ' Row 1 gets the same values in both modes, so it always shows the latest digits.
-            Ex.Worksheets(1).cells(1, data2 + 2).Resize(1, data3).Value = DataArray
+            Ex.Worksheets(1).cells(1, column_offset + 2).Resize(1, digit_count).Value = DataArray
             ' The + 1 keeps row 1 for the values above. A NumericUpDown8 value of 1 writes to row
             ' 2, and 10 writes to row 11. Both writes happen before the per-row flag below is
             ' checked, so the flag never stops them.
-            Ex.Worksheets(1).cells(NumericUpDown8.Value + 1, data2 + 2).Resize(1, data3).Value = DataArray
+            Ex.Worksheets(1).cells(NumericUpDown8.Value + 1, column_offset + 2).Resize(1, digit_count).Value = DataArray
             ' There is one error_rN flag for each grid row from 1 to 256. When the flag for the
             ' current row is 0, the call ends here and buffer_excel is skipped. The same test
             ' repeats for every row number down to 256.
@@ -1134,10 +1135,10 @@ Partial Public Class Form1
 
             End If
             ' This is reached only when the current row's flag is nonzero, or when flex_satır_no
-            ' lies outside 1 to 256, since no flag test matches those rows. It passes data2, which
-            ' is the column offset rather than the worksheet column, and data3, the number of
-            ' digits written.
-            buffer_excel(data2, data3)
+            ' lies outside 1 to 256, since no flag test matches those rows. It passes column_offset,
+            ' which is the column offset rather than the worksheet column, and digit_count, the
+            ' number of digits written.
+            buffer_excel(column_offset, digit_count)
 
         End If
         ' A "Same Row" row always ends here after its single write. It never reaches buffer_excel
@@ -1151,8 +1152,8 @@ hata:
             ' any other mode just returns, and what the failed write held is not passed on.
             If DataGridView1.Rows(flex_satır_no - 1).Cells(1).Value = "Next Row" Then
                 ' tag_buffer receives only the count. The digits themselves stay in DataArray
-                ' columns 0 to data3 - 1.
-                tag_buffer(data3)
+                ' columns 0 to digit_count - 1.
+                tag_buffer(digit_count)
             End If
         Else
             ' Every other error is reported as a missing workbook, whatever raised it. A bad grid

@@ -14,20 +14,20 @@ Partial Public Class Form1
         Dim j, k As Integer
         ' Number of 16-bit values to take. Parsing stops once this many pairs are stored, even if
         ' more bytes remain in the text.
-        Dim i4 As Integer = DataGridView1.Rows(flex_satır_no - 1).Cells(3).Value 'uzunluk
+        Dim value_limit As Integer = DataGridView1.Rows(flex_satır_no - 1).Cells(3).Value 'uzunluk
         ' The -2 here and the +2 in the column index cancel, so the worksheet column equals the
-        ' address in Cells(4). For example, address 10 gives i5 = 8 and column 10. The address
-        ' must be at least 1, since Excel has no column 0.
-        Dim i5 As Integer = DataGridView1.Rows(flex_satır_no - 1).Cells(4).Value - 2 'kayıt adresi
-        Dim t1, t2, t3 As Integer
+        ' address in Cells(4). For example, address 10 gives column_offset = 8 and column 10. The
+        ' address must be at least 1, since Excel has no column 0.
+        Dim column_offset As Integer = DataGridView1.Rows(flex_satır_no - 1).Cells(4).Value - 2 'kayıt adresi
+        Dim value_count, high, low As Integer
         ' Every byte, the last one included, must be followed by a space, because the inner scans
         ' only end a token at a space. A token with no space after it is not read. "1 2 3 4 "
         ' gives the values 258 and 772.
         For j = 1 To TextBox6.Text.Length
-            If t1 >= i4 Then Exit For
+            If value_count >= value_limit Then Exit For
             For k = j To TextBox6.Text.Length
                 If Mid(TextBox6.Text, k, 1) = " " Then
-                    t2 = Mid(TextBox6.Text, j, k - j)
+                    high = Mid(TextBox6.Text, j, k - j)
                     Exit For
                 End If
             Next
@@ -36,31 +36,31 @@ Partial Public Class Form1
             j = k + 1
             For k = j To TextBox6.Text.Length
                 If Mid(TextBox6.Text, k, 1) = " " Then
-                    t3 = Mid(TextBox6.Text, j, k - j)
+                    low = Mid(TextBox6.Text, j, k - j)
                     Exit For
                 End If
             Next
             ' This leaves j on the space after the low byte, and the Next step moves it onto the
             ' following token. Changing either assignment to j shifts the pairing.
             j = k
-            ' The high byte comes first: t2 = 1 and t3 = 2 store 1 * 256 + 2 = 258.
-            DataArray(0, t1) = (t2 * 256) + t3
-            t1 += 1
+            ' The high byte comes first: high = 1 and low = 2 store 1 * 256 + 2 = 258.
+            DataArray(0, value_count) = (high * 256) + low
+            value_count += 1
         Next
         ' With no value taken there is no cell to write, and a range of no columns is an error.
-        If t1 = 0 Then Exit Sub
+        If value_count = 0 Then Exit Sub
         On Error GoTo errsave
         ' "Same Row" writes only row 1. Other modes write the block to row 1 and also to row
         ' NumericUpDown8.Value + 1.
         If DataGridView1.Rows(flex_satır_no - 1).Cells(1).Value = "Same Row" Then
-            ' Resize(1, t1) takes only the first t1 entries of row 0 of DataArray, so entries left
-            ' over from an earlier, longer block are not written.
-            Ex.Worksheets(1).cells(1, i5 + 2).Resize(1, t1).value = DataArray
+            ' Resize(1, value_count) takes only the first value_count entries of row 0 of DataArray,
+            ' so entries left over from an earlier, longer block are not written.
+            Ex.Worksheets(1).cells(1, column_offset + 2).Resize(1, value_count).value = DataArray
         Else
-            Ex.Worksheets(1).cells(1, i5 + 2).Resize(1, t1).value = DataArray
+            Ex.Worksheets(1).cells(1, column_offset + 2).Resize(1, value_count).value = DataArray
             ' The rows are written in order. If the row 1 write fails, this one is not attempted
             ' and control goes straight to errsave.
-            Ex.Worksheets(1).cells(NumericUpDown8.Value + 1, i5 + 2).Resize(1, t1).value = DataArray
+            Ex.Worksheets(1).cells(NumericUpDown8.Value + 1, column_offset + 2).Resize(1, value_count).value = DataArray
             ' For grid rows 1 to 256, a zero error_rN flag for this row ends here without calling
             ' buffer_excel. A nonzero flag, or a grid row above 256, falls through to it.
             If flex_satır_no = 1 And error_r1 = 0 Then Exit Sub
@@ -319,9 +319,9 @@ Partial Public Class Form1
             If flex_satır_no = 254 And error_r254 = 0 Then Exit Sub
             If flex_satır_no = 255 And error_r255 = 0 Then Exit Sub
             If flex_satır_no = 256 And error_r256 = 0 Then Exit Sub
-            ' Receives the shifted address i5, not the column number, together with the count of
-            ' values written.
-            buffer_excel(i5, t1)
+            ' Receives the shifted address column_offset, not the column number, together with the
+            ' count of values written.
+            buffer_excel(column_offset, value_count)
         End If
         Exit Sub
 errsave:
@@ -329,7 +329,7 @@ errsave:
         ' are. Only "Next Row" mode calls tag_buffer, with the value count; in "Same Row" mode
         ' this block is simply not written.
         If Err.Number = -2147418111 Or Err.Number = 50290 Then 'call was rejected by callee -2147418111 - RPC_E_CALL_REJECTED
-            If DataGridView1.Rows(flex_satır_no - 1).Cells(1).Value = "Next Row" Then tag_buffer(t1)
+            If DataGridView1.Rows(flex_satır_no - 1).Cells(1).Value = "Next Row" Then tag_buffer(value_count)
         Else
             ' Any other error is taken as Excel being unavailable. The message is shown and
             ' sending stops, with send_mode = 0 and excel_drm cleared.
@@ -340,38 +340,38 @@ errsave:
     End Sub
     ''' <summary>
     ''' Reads one register value from the worksheet and appends it to the text in Cells(0) as "high
-    ''' low ;". Only the characters before position i3 are kept.
+    ''' low ;". Only the characters before position data_start are kept.
     ''' </summary>
-    Private Sub excel_yaz_code_6(ByVal i3 As Integer)
+    Private Sub excel_yaz_code_6(ByVal data_start As Integer)
         On Error Resume Next
-        Dim i5 As Integer = DataGridView1.Rows(flex_satır_no - 1).Cells(4).Value - 2 'kayıt adresi
-        Dim t4 As String = DataGridView1.Rows(flex_satır_no - 1).Cells(0).Value
-        ' Everything from position i3 on is dropped, so i3 = 1 keeps nothing in front of the
-        ' appended pair.
-        t4 = Mid(t4, 1, i3 - 1)
+        Dim column_offset As Integer = DataGridView1.Rows(flex_satır_no - 1).Cells(4).Value - 2 'kayıt adresi
+        Dim row_text As String = DataGridView1.Rows(flex_satır_no - 1).Cells(0).Value
+        ' Everything from position data_start on is dropped, so data_start = 1 keeps nothing in
+        ' front of the appended pair.
+        row_text = Mid(row_text, 1, data_start - 1)
         On Error GoTo errsave
         Dim str As String
         ' "Same Row" reads row 1. Other modes read row NumericUpDown8.Value + 1, the second row
         ' that excel_yaz_code_3_4 writes, not row 1.
         If DataGridView1.Rows(flex_satır_no - 1).Cells(1).Value = "Same Row" Then
-            ' Column i5 + 2 is the address from Cells(4), the same column that excel_yaz_code_3_4
-            ' writes to.
-            str = Ex.Worksheets(1).Cells(1, i5 + 2).Value
+            ' Column column_offset + 2 is the address from Cells(4), the same column that
+            ' excel_yaz_code_3_4 writes to.
+            str = Ex.Worksheets(1).Cells(1, column_offset + 2).Value
         Else
-            str = Ex.Worksheets(1).Cells(NumericUpDown8.Value + 1, i5 + 2).Value
+            str = Ex.Worksheets(1).Cells(NumericUpDown8.Value + 1, column_offset + 2).Value
         End If
         ' An empty or text cell becomes 0, so the pair appended is "0 0 ;".
         If IsNumeric(str) = False Then str = 0
         ' Values outside 0 to 65535 also become 0, because they do not fit in two bytes.
         If str > 65535 Or str < 0 Then str = 0 'yazılan değer maxsimum 65535 olmalıdır
-        ' str / 256 is a floating division, and assigning it to an Integer rounds to nearest, so ı
-        ' can come out one too high. The next line corrects it. For 400, 400 / 256 = 1.5625 rounds
-        ' to 2; 512 > 400, so ı becomes 1 and the low byte is 144.
-        Dim ı As Integer = str / 256
-        If (ı * 256) > str Then ı -= 1
+        ' str / 256 is a floating division, and assigning it to an Integer rounds to nearest, so the
+        ' high byte can come out one too high. The next line corrects it. For 400, 400 / 256 =
+        ' 1.5625 rounds to 2; 512 > 400, so high becomes 1 and the low byte is 144.
+        Dim high As Integer = str / 256
+        If (high * 256) > str Then high -= 1
         ' Examples: 65535 gives "255 255 ;" and 400 gives "1 144 ;".
-        t4 &= ı & " " & (str - (ı * 256)) & " ;"
-        DataGridView1.Rows(flex_satır_no - 1).Cells(0).Value = t4
+        row_text &= high & " " & (str - (high * 256)) & " ;"
+        DataGridView1.Rows(flex_satır_no - 1).Cells(0).Value = row_text
         Exit Sub
 errsave:
         ' A busy Excel leaves Cells(0) unchanged and sending running. Any other error stops
